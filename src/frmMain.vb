@@ -219,7 +219,7 @@ Friend Class frmMain
     End If
   End Sub
   
-  Private Sub DisplayItem(ByRef Item As ListViewItem)
+  Private Sub DisplayItem(ByVal Item As ListViewItem)
     'put the item into the edit textboxes
     Try
       Dim id As Integer
