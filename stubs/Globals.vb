@@ -130,7 +130,12 @@ Namespace LibSpacejockWin
             ''' </summary>
             Public Shared Sub RunFile(Filename As String)
                 Try
-                    Process.Start(Filename)
+                    Try
+                        Process.Start(Filename)
+                    Catch ex As ComponentModel.Win32Exception
+                        ' Mono's shell execute opens no documents or addresses; the desktop's xdg-open does.
+                        Process.Start("xdg-open", """" & Filename & """")
+                    End Try
                 Catch ex As Exception
                     cLog.AddAction(ex, MethodBase.GetCurrentMethod)
                 End Try
