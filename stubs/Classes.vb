@@ -65,12 +65,14 @@ Namespace LibSpacejockWin
         End Sub
 
         Private Sub PrintPage(sender As Object, e As PrintPageEventArgs)
+            ' In points, as Mono's printing draws every unit as a point; the margins are in hundredths of an inch.
+            e.Graphics.PageUnit = GraphicsUnit.Point
             Dim Format As New StringFormat
-            Format.SetTabStops(0, New Single() {100, 150})
+            Format.SetTabStops(0, New Single() {80, 120})
             Dim LineHeight As Single = PrintFont.GetHeight(e.Graphics)
-            Dim Y As Single = e.MarginBounds.Top
-            Do While NextLine < Lines.Length AndAlso Y + LineHeight <= e.MarginBounds.Bottom
-                e.Graphics.DrawString(Lines(NextLine), PrintFont, Brushes.Black, e.MarginBounds.Left, Y, Format)
+            Dim Y As Single = e.MarginBounds.Top * 0.72F
+            Do While NextLine < Lines.Length AndAlso Y + LineHeight <= e.MarginBounds.Bottom * 0.72F
+                e.Graphics.DrawString(Lines(NextLine), PrintFont, Brushes.Black, e.MarginBounds.Left * 0.72F, Y, Format)
                 Y += LineHeight
                 NextLine += 1
             Loop

@@ -6,9 +6,10 @@ Imports System.Diagnostics
 Public Class PrintTests
 
     <Fact>
-    Public Sub PrintListPrintsTheHeaderAndEveryLoanInListOrder()
+    Public Sub PrintListPrintsTheHeaderAndEveryLoanInListOrderOverPages()
         Dim Folder As String = NewDataFolder()
-        WriteLoans(Folder, "Ladder|Bob|2026-03-01", "Drill|Ann|2026-03-09")
+        Dim Days As IEnumerable(Of Integer) = Enumerable.Range(1, 70)
+        WriteLoans(Folder, Days.Select(Function(Day) "Item " & Day & "|Person " & Day & "|" & #1/1/2025#.AddDays(Day).ToString("yyyy-MM-dd")).ToArray)
         Dim Printed As New DirectoryInfo(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF"))
         Printed.Create()
         Dim Before As Date = Now.AddSeconds(-1)
@@ -26,9 +27,10 @@ Public Class PrintTests
         Using Reader As Process = Process.Start(New ProcessStartInfo("pdftotext", "-layout """ & Pdf.FullName & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
             Text = Reader.StandardOutput.ReadToEnd
         End Using
+        Assert.Equal(2, Text.Split({vbFormFeed}, StringSplitOptions.RemoveEmptyEntries).Count(Function(Page) Page.Trim <> ""))
         Dim Lines() As String = Text.Split({vbLf, vbFormFeed}, StringSplitOptions.RemoveEmptyEntries).Select(Function(Line) String.Join(" ", Line.Split({" "c}, StringSplitOptions.RemoveEmptyEntries))).Where(Function(Line) Line <> "").ToArray
-        Assert.Equal({"Loans list for " & cDateSubs.ShortFormatDate(Now), "Date Lent to Item",
-                      cDateSubs.ShortFormatDate(#3/9/2026#) & " Ann Drill", cDateSubs.ShortFormatDate(#3/1/2026#) & " Bob Ladder"}, Lines)
+        Assert.Equal({"Loans list for " & cDateSubs.ShortFormatDate(Now), "Date Lent to Item"}.Concat(
+                     Days.Reverse.Select(Function(Day) cDateSubs.ShortFormatDate(#1/1/2025#.AddDays(Day)) & " Person " & Day & " Item " & Day)), Lines)
     End Sub
 
 End Class
