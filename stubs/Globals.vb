@@ -90,7 +90,7 @@ Namespace LibSpacejockWin
 
         Public Class cFile
             ''' <summary>
-            ''' Reads the file as UTF-8 text; False when it can't be read.
+            ''' Reads the file as text, UTF-8 unless a byte order mark names another; False when it can't be read.
             ''' </summary>
             Public Shared Function LoadTextFile(Filename As String, ByRef Contents As String, LogErrors As Boolean) As Boolean
                 Try
@@ -103,7 +103,7 @@ Namespace LibSpacejockWin
             End Function
 
             ''' <summary>
-            ''' Reads the file in the encoding its byte order mark names; a missing file gives "".
+            ''' As LoadTextFile, but a missing file is no error: it gives "".
             ''' </summary>
             Public Shared Function ReadTextAuto(Filename As String, ByRef Contents As String, LogErrors As Boolean) As Boolean
                 Contents = ""
