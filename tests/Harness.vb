@@ -81,6 +81,16 @@ Friend Module Harness
                End Sub
     End Function
 
+    ''' <summary>
+    ''' Runs a command-line tool and gives what it printed.
+    ''' </summary>
+    Public Function Output(Tool As String, Arguments As String) As String
+        Using Running As Diagnostics.Process = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo(Tool, Arguments) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+            Output = Running.StandardOutput.ReadToEnd.Trim
+            Running.WaitForExit()
+        End Using
+    End Function
+
     Public Function Wait(Done As Func(Of Boolean), Seconds As Integer) As Boolean
         Dim Until As Date = Now.AddSeconds(Seconds)
         Do Until Done() OrElse Now > Until

@@ -23,10 +23,7 @@ Public Class PrintTests
                              Return Pdf IsNot Nothing AndAlso Pdf.Length > 0
                          End Function, 30))
         Delay(1)
-        Dim Text As String = ""
-        Using Reader As Process = Process.Start(New ProcessStartInfo("pdftotext", "-layout """ & Pdf.FullName & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-            Text = Reader.StandardOutput.ReadToEnd
-        End Using
+        Dim Text As String = Output("pdftotext", "-layout """ & Pdf.FullName & """ -")
         Assert.Equal(2, Text.Split({vbFormFeed}, StringSplitOptions.RemoveEmptyEntries).Count(Function(Page) Page.Trim <> ""))
         Dim Lines() As String = Text.Split({vbLf, vbFormFeed}, StringSplitOptions.RemoveEmptyEntries).Select(Function(Line) String.Join(" ", Line.Split({" "c}, StringSplitOptions.RemoveEmptyEntries))).Where(Function(Line) Line <> "").ToArray
         Assert.Equal({"Loans list for " & cDateSubs.ShortFormatDate(Now), "Date Lent to Item"}.Concat(

@@ -41,17 +41,17 @@ Public Class StartTests
         Dim Folder As String = Path.Combine(Environment.GetEnvironmentVariable("XDG_CONFIG_HOME"), "yLend2")
         Dim Program As New ProcessStartInfo("mono", Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "yLend2.exe")) With {.UseShellExecute = False}
         ' Windows of this test run's own forms may linger in the X server after they are disposed.
-        Dim Lingering() As String = XDoTool("search --onlyvisible --name ""yLend2 by""").Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
+        Dim Lingering() As String = Output("xdotool", "search --onlyvisible --name ""yLend2 by""").Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
         Using Running As Process = Process.Start(Program)
             Dim Window As String = Nothing
             Assert.True(Wait(Function()
-                                 Window = XDoTool("search --onlyvisible --name ""yLend2 by""").Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Except(Lingering).FirstOrDefault
+                                 Window = Output("xdotool", "search --onlyvisible --name ""yLend2 by""").Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Except(Lingering).FirstOrDefault
                                  Return Window IsNot Nothing
                              End Function, 30))
             For Attempt As Integer = 1 To 5
-                XDoTool("mousemove --window " & Window & " 28 18 click 1")
+                Output("xdotool", "mousemove --window " & Window & " 28 18 click 1")
                 Delay(0.7)
-                XDoTool("mousemove --window " & Window & " 60 76 click 1")
+                Output("xdotool", "mousemove --window " & Window & " 60 76 click 1")
                 If Running.WaitForExit(3000) Then Exit For
             Next
             Dim Ended As Boolean = Running.HasExited
@@ -64,12 +64,5 @@ Public Class StartTests
         Assert.Contains(Settings, Function(Line) Line.StartsWith("Main.Width="))
         Assert.Contains("Main.Column2=319", Settings)
     End Sub
-
-    Private Function XDoTool(Arguments As String) As String
-        Using Tool As Process = Process.Start(New ProcessStartInfo("xdotool", Arguments) With {.UseShellExecute = False, .RedirectStandardOutput = True})
-            XDoTool = Tool.StandardOutput.ReadToEnd.Trim
-            Tool.WaitForExit()
-        End Using
-    End Function
 
 End Class
