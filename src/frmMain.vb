@@ -278,7 +278,7 @@ Friend Class frmMain
   ''' TimerUpdate has a 5000 ms interval and is switched off on its first tick, so the automatic
   ''' update check runs at most once per session.
   ''' </summary>
-  Private Sub Timer3_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TimerUpdate.Tick
+  Private Sub TimerUpdate_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TimerUpdate.Tick
     TimerUpdate.Enabled = False
     'should we check for updates?
     If Not Updater.NoAutoCheck Then
