@@ -57,8 +57,7 @@ Friend Class frmMain
     
     ' Items are removed from cItems only, not from the list view being looped over. FillList then
     ' rebuilds the view.
-    For Each ListViewItemLoopVariable As ListViewItem In ListView1.SelectedItems
-      Dim lvi As ListViewItem = ListViewItemLoopVariable
+    For Each lvi As ListViewItem In ListView1.SelectedItems
       cItems.RemoveItemByID(CInt(lvi.Name))
     Next
     
