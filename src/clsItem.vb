@@ -94,17 +94,12 @@ Public Class clsItem
             Dim SBP As New StringBuilder
             SBP.AppendLine(vbTab & OpenTag)
             SBP.Append(Me.BaseDataAsXML())
-            Dim Data As String = ""
             ' These element names must match the ones read in CreateFromXML, or the field will not
             ' load back.
-            Data = vbTab & vbTab & cXml.EncloseString(mvarLentTo, "<LentTo>", "</LentTo>")
-            SBP.AppendLine(Data)
-            Data = vbTab & vbTab & cXml.EncloseString(mvarAddress, "<Address>", "</Address>")
-            SBP.AppendLine(Data)
-            Data = vbTab & vbTab & cXml.EncloseString(mvarPhone, "<Phone>", "</Phone>")
-            SBP.AppendLine(Data)
-            Data = vbTab & vbTab & cXml.EncloseDate(mvarDateLent, "<DateLent>", "</DateLent>")
-            SBP.AppendLine(Data)
+            SBP.AppendLine(vbTab & vbTab & cXml.EncloseString(mvarLentTo, "<LentTo>", "</LentTo>"))
+            SBP.AppendLine(vbTab & vbTab & cXml.EncloseString(mvarAddress, "<Address>", "</Address>"))
+            SBP.AppendLine(vbTab & vbTab & cXml.EncloseString(mvarPhone, "<Phone>", "</Phone>"))
+            SBP.AppendLine(vbTab & vbTab & cXml.EncloseDate(mvarDateLent, "<DateLent>", "</DateLent>"))
             SBP.AppendLine(vbTab & CloseTag)
             DataAsXML = SBP.ToString
         Catch ex As Exception
