@@ -78,7 +78,7 @@ Public Class clsItems
         'now look for items
         Dim Lines(1) As String
         Dim Item As New clsItem
-        cXML.ExtractXMLArray(XMLData, OpenGroupTag, CloseGroupTag, Item.CloseTag, Lines)
+        cXml.ExtractXMLArray(XMLData, OpenGroupTag, CloseGroupTag, Item.CloseTag, Lines)
         For lp As Integer = 0 To Lines.Length - 1
             ' Text comparison makes the tag match case-insensitive. Fragments without the item
             ' open tag are skipped.
